@@ -340,7 +340,7 @@ Partial Public Class Form1
         End If
         SaveFileDialog1.Filter = "Sonic Maker Level|*.sml"
     End Sub
-    Private Sub SaveForSonicMakerToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub SaveForSonicMakerToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SaveForSonicMakerToolStripMenuItem.Click
         Dim t As Integer = SaveFileDialog1.ShowDialog()
         Dim ctrl As Control
         Dim i As Integer = 0
