@@ -194,7 +194,7 @@ Partial Public Class Form1
         End If
     End Sub
     Private Sub ToolStripButton2_Click(sender As Object, e As EventArgs) Handles ToolStripButton2.Click
-        MsgBox("Not available in this build")
+        ToolStripButton2_Click()
     End Sub
     Private Sub ToolStripButton2_Click()
         Dim t As Integer = OpenFileDialog1.ShowDialog()
@@ -203,7 +203,12 @@ Partial Public Class Form1
             Dim yy As Integer
             Panel2.Controls.Clear()
             Dim reader As StreamReader = File.OpenText(OpenFileDialog1.FileName())
-            ' Reads records of three lines each: name, Left, Top.
+            ' The first two lines are the marker's foot, as Save writes it: the marker goes back
+            ' first, with its bottom-centre there, so that every later item finds it.
+            xx = Val(reader.ReadLine) - Sonic1.BackgroundImage.Width / 2
+            yy = Val(reader.ReadLine) - Sonic1.BackgroundImage.Height
+            TileMakeExt(Sonic1.BackgroundImage, "Sonic1Make", xx, yy, Sonic1.BackgroundImage.Width, Sonic1.BackgroundImage.Height)
+            ' Then reads records of three lines each: name, Left, Top.
             While reader.Peek <> -1
                 Dim line As String = reader.ReadLine()
                 Dim ln As String = line

@@ -182,6 +182,31 @@ Public Class EditorTests
         Next
     End Sub
 
+    Private Function Layout() As String()
+        Return f.Panel2.Controls.Cast(Of Control).Select(Function(c) c.Name & " " & c.Bounds.ToString).OrderBy(Function(l) l).ToArray
+    End Function
+
+    <Fact>
+    Public Sub Open_BringsBackWhatSaveWrote_AndCancelKeepsTheCanvas()
+        Place(f.Tile4, 256, 0)
+        Place(f.Ring1, 300, 40)
+        Place(f.Spike1, 64, 200)
+        Item("Sonic1Make").Location = New Point(100, 50)
+        Dim saved As String() = Layout()
+        f.SaveFileDialog1.FileName = Path.Combine(dir, "a.sml")
+        Answer(True)
+        f.ToolStripButton3.PerformClick()
+        Answer(True)
+        f.ToolStripButton1.PerformClick()
+        f.OpenFileDialog1.FileName = Path.Combine(dir, "a.sml")
+        Answer(True)
+        f.ToolStripButton2.PerformClick()
+        Assert.Equal(saved, Layout())
+        Answer(False)
+        f.ToolStripButton2.PerformClick()
+        Assert.Equal(saved, Layout())
+    End Sub
+
     <Fact>
     Public Sub Export_WritesTheEngineFile_AndOffersSmlAgain()
         f.TextBox1.Text = "Zone 1"
