@@ -42,7 +42,8 @@ Partial Class Form1
         Me.ToolStripButton2 = New ToolStripButton("Open")
         Me.ToolStripButton3 = New ToolStripButton("Save")
         Me.ToolStripSeparator2 = New ToolStripSeparator
-        Me.ToolStrip1.Items.AddRange(New ToolStripItem() {Me.ToolStripButton1, Me.ToolStripButton2, Me.ToolStripButton3, Me.ToolStripSeparator2})
+        Me.ToolStripButton5 = New ToolStripButton("Test")
+        Me.ToolStrip1.Items.AddRange(New ToolStripItem() {Me.ToolStripButton1, Me.ToolStripButton2, Me.ToolStripButton3, Me.ToolStripSeparator2, Me.ToolStripButton5})
         Me.StatusStrip1 = New StatusStrip
         Me.ToolStripStatusLabel1 = New ToolStripStatusLabel("0")
         Me.ToolStripStatusLabel4 = New ToolStripStatusLabel("0")
@@ -239,4 +240,5 @@ Partial Class Form1
     Friend WithEvents RedoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ExportToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents GameMakerEngineToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripButton5 As System.Windows.Forms.ToolStripButton
 End Class

@@ -375,7 +375,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub ToolStripButton5_Click(sender As Object, e As EventArgs)
+    Private Sub ToolStripButton5_Click(sender As Object, e As EventArgs) Handles ToolStripButton5.Click
         Dim ctrl As Control
         Dim i As Integer = 0
 

@@ -224,6 +224,33 @@ Public Class EditorTests
     End Sub
 
     <Fact>
+    Public Sub TestButton_WritesTheLevelBesideTheProgramAndStartsTheEngine()
+        ' The test host's folder stands for the program's; a script in the engine's place tells that it was started.
+        Dim data As String = Path.Combine(Application.StartupPath, "data")
+        Dim engine As String = Path.Combine(data, "engines", "AutoGMSonic.exe")
+        Assert.False(Directory.Exists(data), data)
+        Try
+            Directory.CreateDirectory(Path.GetDirectoryName(engine))
+            File.WriteAllText(engine, "#!/bin/sh" & vbLf & "touch " & dir & "/started" & vbLf)
+            Process.Start("chmod", "+x " & engine).WaitForExit()
+            f.TextBox1.Text = "Zone 1"
+            Place(f.Tile5, 256, 0)
+            Place(f.Spike1, 40, 216)
+            f.ToolStripButton5.PerformClick()
+            Assert.Equal({"Zone 1", "14.5", "39", "4096", "3072", "instance_create(40,216,objSpike1Make); instance_create(256,0,objTile5Make); "},
+                         File.ReadAllLines(Path.Combine(data, "engines", "tempdata.dat")))
+            Dim waited As Integer = 0
+            While Not File.Exists(Path.Combine(dir, "started")) AndAlso waited < 100
+                Threading.Thread.Sleep(100)
+                waited += 1
+            End While
+            Assert.True(File.Exists(Path.Combine(dir, "started")))
+        Finally
+            Directory.Delete(data, True)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub LevelName_SetsTheTitle()
         f.TextBox1.Text = "Zone 1"
         Assert.Equal("Zone 1 - Sonic Maker", f.Text)
