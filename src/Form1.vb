@@ -67,16 +67,15 @@ Partial Public Class Form1
         ' Snaps to the nearest multiple of W. CInt rounds half to even, so with W=128, X=192 gives
         ' 1.5, which rounds to 2, and X becomes 256, while X=320 gives 2.5, which rounds to 2, and
         ' X becomes 256.
-        X = (W) * CInt(X / W)
+        X = W * CInt(X / W)
     End Sub
     Private Sub SnapToGridY(ByRef Y As Integer, ByVal H As Double)
-        Y = (H) * CInt(Y / H)
+        Y = H * CInt(Y / H)
     End Sub
     Public Sub TileMake(ByVal tileimage As Image, ByVal name As String, ByVal W As Integer, ByVal H As Integer)
         Dim newPicturebox As New PictureBox
         Dim a As Integer = 0
         Dim b As Integer = 0
-        Dim bkc As Color
         ' A scrolled canvas has a negative Left/Top. Negating it puts the new item at the visible
         ' top-left; Left = -300 gives a = 300.
         If Panel2.Left < 0 Then
@@ -128,7 +127,6 @@ Partial Public Class Form1
         newPicturebox.Focus()
         newPicturebox.BringToFront()
         Me.Controls.Find("Sonic1Make", True)(0).BringToFront()
-        Dim bkc As Color
     End Sub
     Protected Sub IndClick(ByVal sender As Object, ByVal e As System.EventArgs)
         ' Double-click deletes an item, but the player marker can never be removed this way.
@@ -221,10 +219,9 @@ Partial Public Class Form1
             ' Then reads records of three lines each: name, Left, Top.
             While reader.Peek <> -1
                 Dim line As String = reader.ReadLine()
-                Dim ln As String = line
                 ' Removes the last four characters, the "Make" suffix; "Ring1Make" becomes
                 ' "Ring1", the palette control whose image and size are reused.
-                ln = ln.Remove(line.Length - 1 - 3)
+                Dim ln As String = line.Remove(line.Length - 4)
                 xx = Val(reader.ReadLine)
                 yy = Val(reader.ReadLine)
                 Dim newPicturebox As New PictureBox
