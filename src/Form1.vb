@@ -107,10 +107,10 @@ Partial Public Class Form1
         ' so the marker must be created before any other item.
         Panel2.Controls.Find("Sonic1Make", True)(0).BringToFront()
     End Sub
-    Public Sub TileMakeExt(ByVal tileimage As Image, ByVal name As String, ByVal Xx As Integer, ByVal Yy As Integer, ByVal W As Integer, ByVal H As Integer)
+    Public Sub TileMakeExt(ByVal tileimage As Image, ByVal name As String, ByVal X As Integer, ByVal Y As Integer, ByVal W As Integer, ByVal H As Integer)
         Dim newPicturebox As New PictureBox
-        newPicturebox.Left = Xx
-        newPicturebox.Top = Yy
+        newPicturebox.Left = X
+        newPicturebox.Top = Y
         newPicturebox.Name = name
         newPicturebox.Width = W
         newPicturebox.Height = H
@@ -198,9 +198,9 @@ Partial Public Class Form1
         End If
     End Sub
     Private Sub ToolStripButton2_Click(sender As Object, e As EventArgs) Handles ToolStripButton2.Click
-        ToolStripButton2_Click()
+        LoadLevel()
     End Sub
-    Private Sub ToolStripButton2_Click()
+    Private Sub LoadLevel()
         Dim t As Integer = OpenFileDialog1.ShowDialog()
         If t = System.Windows.Forms.DialogResult.OK Then
             Dim xx As Integer
@@ -221,7 +221,7 @@ Partial Public Class Form1
                 Dim line As String = reader.ReadLine()
                 ' Removes the last four characters, the "Make" suffix; "Ring1Make" becomes
                 ' "Ring1", the palette control whose image and size are reused.
-                Dim ln As String = line.Remove(line.Length - 4)
+                Dim paletteName As String = line.Remove(line.Length - 4)
                 xx = Val(reader.ReadLine)
                 yy = Val(reader.ReadLine)
                 Dim newPicturebox As New PictureBox
@@ -229,13 +229,13 @@ Partial Public Class Form1
                 newPicturebox.Top = yy
                 newPicturebox.Name = line
                 ' Find(...)(0) throws if no palette control carries the stripped name.
-                newPicturebox.Width = Controls.Find(ln, True)(0).BackgroundImage.Width
-                newPicturebox.Height = Controls.Find(ln, True)(0).BackgroundImage.Height
+                newPicturebox.Width = Controls.Find(paletteName, True)(0).BackgroundImage.Width
+                newPicturebox.Height = Controls.Find(paletteName, True)(0).BackgroundImage.Height
                 newPicturebox.Cursor = Cursors.SizeAll
                 newPicturebox.Parent = Panel2
                 newPicturebox.BackColor = Color.Transparent
                 newPicturebox.BorderStyle = BorderStyle.None
-                newPicturebox.Image = Controls.Find(ln, True)(0).BackgroundImage
+                newPicturebox.Image = Controls.Find(paletteName, True)(0).BackgroundImage
                 AddHandler newPicturebox.DoubleClick, AddressOf IndClick
                 AddHandler newPicturebox.MouseUp, AddressOf IndMouseUp
                 AddHandler newPicturebox.MouseDown, AddressOf IndMouseDown
@@ -259,11 +259,11 @@ Partial Public Class Form1
 
             Dim writer As StreamWriter = File.CreateText(SaveFileDialog1.FileName)
 
-            Dim spd As Control = Panel2.Controls.Find("Sonic1Make", True)(0)
+            Dim marker As Control = Panel2.Controls.Find("Sonic1Make", True)(0)
             ' Writes the marker's bottom-centre, not its corner. "/" is floating division, so Left
             ' 100 and Width 29 give 114.5. Top 50 with Height 39 gives 89.
-            writer.WriteLine(spd.Left + spd.Width / 2)
-            writer.WriteLine(spd.Top + spd.Height)
+            writer.WriteLine(marker.Left + marker.Width / 2)
+            writer.WriteLine(marker.Top + marker.Height)
 
             While i < Panel2.Controls.Count
 
@@ -331,12 +331,12 @@ Partial Public Class Form1
 
             Dim writer As StreamWriter = File.CreateText(SaveFileDialog1.FileName)
 
-            Dim spd As Control = Panel2.Controls.Find("Sonic1Make", True)(0)
+            Dim marker As Control = Panel2.Controls.Find("Sonic1Make", True)(0)
             ' The header is level name, marker foot X, marker foot Y, canvas width and canvas
             ' height, one per line. All items then follow on a single line of calls.
             writer.WriteLine(TextBox1.Text)
-            writer.WriteLine(spd.Left + spd.Width / 2)
-            writer.WriteLine(spd.Top + spd.Height)
+            writer.WriteLine(marker.Left + marker.Width / 2)
+            writer.WriteLine(marker.Top + marker.Height)
             writer.WriteLine(Panel2.Width)
             writer.WriteLine(Panel2.Height)
 
@@ -365,10 +365,10 @@ Partial Public Class Form1
 
             Dim writer As StreamWriter = File.CreateText(SaveFileDialog1.FileName)
 
-            Dim spd As Control = Panel2.Controls.Find("Sonic1Make", True)(0)
+            Dim marker As Control = Panel2.Controls.Find("Sonic1Make", True)(0)
 
-            writer.WriteLine(spd.Left + spd.Width / 2)
-            writer.WriteLine(spd.Top + spd.Height)
+            writer.WriteLine(marker.Left + marker.Width / 2)
+            writer.WriteLine(marker.Top + marker.Height)
 
             While i < Panel2.Controls.Count
 
@@ -392,11 +392,11 @@ Partial Public Class Form1
 
         ' Overwrites a fixed temp file beside the executable each time.
         Dim writer As StreamWriter = File.CreateText(Application.StartupPath & "\data\engines\tempdata.dat")
-        Dim spd As Control = Panel2.Controls.Find("Sonic1Make", True)(0)
+        Dim marker As Control = Panel2.Controls.Find("Sonic1Make", True)(0)
 
         writer.WriteLine(TextBox1.Text)
-        writer.WriteLine(spd.Left + spd.Width / 2)
-        writer.WriteLine(spd.Top + spd.Height)
+        writer.WriteLine(marker.Left + marker.Width / 2)
+        writer.WriteLine(marker.Top + marker.Height)
         writer.WriteLine(Panel2.Width)
         writer.WriteLine(Panel2.Height)
 
@@ -434,10 +434,10 @@ Partial Public Class Form1
 
             Dim writer As StreamWriter = File.CreateText(SaveFileDialog1.FileName)
 
-            Dim spd As Control = Panel2.Controls.Find("Sonic1Make", True)(0)
+            Dim marker As Control = Panel2.Controls.Find("Sonic1Make", True)(0)
             writer.WriteLine(TextBox1.Text)
-            writer.WriteLine(spd.Left + spd.Width / 2)
-            writer.WriteLine(spd.Top + spd.Height)
+            writer.WriteLine(marker.Left + marker.Width / 2)
+            writer.WriteLine(marker.Top + marker.Height)
             writer.WriteLine(Panel2.Width)
             writer.WriteLine(Panel2.Height)
 
