@@ -185,17 +185,20 @@ Partial Public Class Form1
         ' has been placed.
         If Panel2.Controls.Count > 1 Then
             Dim s As Integer = MsgBox("Clear all objects and tiles from layout?", MsgBoxStyle.OkCancel, "New Layout")
-            ' Controls.Clear also removes the marker, so it is recreated straight away. The removed
-            ' items are disposed, as Clear leaves them holding their window handles.
+            ' Controls.Clear also removes the marker, so it is recreated straight away.
             If s = MsgBoxResult.Ok Then
-                Dim old As Control() = Panel2.Controls.Cast(Of Control).ToArray()
-                Panel2.Controls.Clear()
-                For Each c As Control In old
-                    c.Dispose()
-                Next
+                ClearCanvas()
                 TileMake(Sonic1.BackgroundImage, "Sonic1Make", Sonic1.BackgroundImage.Width, Sonic1.BackgroundImage.Height)
             End If
         End If
+    End Sub
+    Private Sub ClearCanvas()
+        ' Controls.Clear leaves the removed items holding their window handles, so they are disposed.
+        Dim old As Control() = Panel2.Controls.Cast(Of Control).ToArray()
+        Panel2.Controls.Clear()
+        For Each c As Control In old
+            c.Dispose()
+        Next
     End Sub
     Private Sub ToolStripButton2_Click(sender As Object, e As EventArgs) Handles ToolStripButton2.Click
         LoadLevel()
@@ -205,11 +208,7 @@ Partial Public Class Form1
         If t = System.Windows.Forms.DialogResult.OK Then
             Dim xx As Integer
             Dim yy As Integer
-            Dim old As Control() = Panel2.Controls.Cast(Of Control).ToArray()
-            Panel2.Controls.Clear()
-            For Each c As Control In old
-                c.Dispose()
-            Next
+            ClearCanvas()
             Dim reader As StreamReader = File.OpenText(OpenFileDialog1.FileName())
             ' The first two lines are the marker's foot, as Save writes it: the marker goes back
             ' first, with its bottom-centre there, so that every later item finds it.
@@ -290,11 +289,7 @@ Partial Public Class Form1
             ' uses OkCancel with Ok.
             Dim s As Integer = MsgBox("Clear all objects and tiles from layout?", MsgBoxStyle.YesNo, "New Layout")
             If s = MsgBoxResult.Yes Then
-                Dim old As Control() = Panel2.Controls.Cast(Of Control).ToArray()
-                Panel2.Controls.Clear()
-                For Each c As Control In old
-                    c.Dispose()
-                Next
+                ClearCanvas()
                 TileMake(Sonic1.BackgroundImage, "Sonic1Make", Sonic1.BackgroundImage.Width, Sonic1.BackgroundImage.Height)
             End If
         End If
